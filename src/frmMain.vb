@@ -594,7 +594,8 @@ Public Class frmMain
             'Open the file for reading
             myStreamReader = New StreamReader(myFile.FileName)
             'Load file into command list box
-            rtbCommands.Text = myStreamReader.ReadToEnd
+            ' Mono's RichTextBox keeps a CR LF as it is given, so each CR is dropped here.
+            rtbCommands.Text = myStreamReader.ReadToEnd.Replace(vbCrLf, vbLf)
             myStreamReader.Close()
 
             myStreamReader = Nothing
@@ -1125,7 +1126,7 @@ Public Class frmMain
             'Open the file for reading
             myStreamReader = New StreamReader(myFile.FileName)
             'Load file into command list box
-            rtbCommandBuilder.Text = myStreamReader.ReadToEnd
+            rtbCommandBuilder.Text = myStreamReader.ReadToEnd.Replace(vbCrLf, vbLf)
             myStreamReader.Close()
 
             myStreamReader = Nothing
@@ -1454,9 +1455,9 @@ Public Class frmMain
                 ' txbData empty and is skipped by the test above.
                 If rtbCommandBuilder.Text.Length > 3 Then
                     rtbCommandBuilder.Text = rtbCommandBuilder.Text.Substring _
-                        (0, rtbCommandBuilder.Text.Length - 3) & txbData.Text & vbCrLf & "END"
+                        (0, rtbCommandBuilder.Text.Length - 3) & txbData.Text & vbLf & "END"
                 Else
-                    rtbCommandBuilder.Text = txbData.Text & vbCrLf & "END"
+                    rtbCommandBuilder.Text = txbData.Text & vbLf & "END"
                 End If
 
                 ' Moves the caret to the end so the newest line scrolls into view.
