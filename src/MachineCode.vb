@@ -94,11 +94,12 @@ Public Class Workstation
             End Try
 
             output = ""
-            ' ReadExisting does not block, so this loop runs until a carriage return arrives.
+            ' Mono's ReadExisting waits while nothing has arrived, so it is called only when
+            ' BytesToRead shows data, and this loop runs until a carriage return arrives.
             ' DoEvents lets the UI set RestartFlag to break out, and RestartFlag is cleared before
             ' reconnecting.
             Do
-                output += MyPort.ReadExisting
+                If MyPort.BytesToRead > 0 Then output += MyPort.ReadExisting
                 System.Windows.Forms.Application.DoEvents()
                 If RestartFlag Then
                     RestartFlag = False
@@ -164,7 +165,7 @@ Public Class Workstation
     ''' </summary>
     Public Sub ResetCommunictions()
         MyPort.DiscardOutBuffer()
-        MyPort.ReadExisting()
+        If MyPort.BytesToRead > 0 Then MyPort.ReadExisting()
 
 
         If Not ConnectToInfinity() Then
