@@ -124,6 +124,7 @@ Public Class frmMain
             RunProgram()
 
             btnOpenFile.Enabled = True
+            mnuCommunications.Enabled = True
 
             'Switch button to start
             mnuRestartComm.Enabled = False
