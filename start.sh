@@ -6,6 +6,7 @@ cd "$(dirname "$0")"
 dotnet build src/EldeRio.vbproj
 gcc -shared -fPIC -o stubs/ptyserial.so stubs/ptyserial.c -ldl
 stubs=$PWD/stubs
+export FONTCONFIG_FILE=$PWD/fonts.conf
 cd src/bin/Debug/net48
 CONTROLLER_LOG=$PWD/controller.log socat pty,raw,echo=0,link=COM1 EXEC:"$stubs/controller.sh" &
 trap 'kill $!' EXIT
