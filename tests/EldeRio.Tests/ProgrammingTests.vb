@@ -1,11 +1,5 @@
 Public Class ProgrammingTests
-    Implements IDisposable
-
-    Private ReadOnly Main As frmMain = OpenMainForm()
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        CloseMainForm(Main)
-    End Sub
+    Inherits MainWindowTest
 
     <Fact>
     Public Sub ClicksAddCommandsBeforeEndWithWhatTheyNeedAndDeleteRemovesTheLast()

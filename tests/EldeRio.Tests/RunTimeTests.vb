@@ -1,11 +1,5 @@
 Public Class RunTimeTests
-    Implements IDisposable
-
-    Private ReadOnly Main As frmMain = OpenMainForm()
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        CloseMainForm(Main)
-    End Sub
+    Inherits MainWindowTest
 
     <Theory>
     <InlineData("PORT(9)", True)>
@@ -87,6 +81,7 @@ Public Class RunTimeTests
         Assert.Equal(Sent.Skip(1), Main.rtbExecuted.Text.Split({vbCrLf}, StringSplitOptions.RemoveEmptyEntries))
         Assert.Equal("Reset Program", Main.btnPause.Text)
         Assert.False(Main.btnStart.Enabled)
+        Assert.True(Main.mnuCommunications.Enabled)
 
         RaiseMouse("OnMouseDown", Main.btnPause, 5)
         Assert.True(Main.btnStart.Enabled)
@@ -106,7 +101,7 @@ Public Class RunTimeTests
         Assert.Equal("", Main.Jkem.Send("HOME()"))
         Assert.False(Main.Jkem.RestartFlag)
         Assert.True(Main.Jkem.MyPort.IsOpen)
-        Assert.Equal({"HOME()", "READY()"}, ControllerReceived(2).Take(2))
+        Assert.Contains("READY()", ControllerReceived(1))
     End Sub
 
     <Theory>

@@ -110,3 +110,15 @@ Public Module TestSupport
     End Sub
 
 End Module
+
+''' <summary>A test class that opens the main window for each test and closes it afterwards.</summary>
+Public MustInherit Class MainWindowTest
+    Implements IDisposable
+
+    Protected ReadOnly Main As frmMain = OpenMainForm()
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        CloseMainForm(Main)
+    End Sub
+
+End Class
