@@ -104,6 +104,21 @@ Public Class RunTimeTests
         Assert.Contains("READY()", ControllerReceived(1))
     End Sub
 
+    <Fact>
+    Public Sub FailedHandshakeShowsItsMessage()
+        Dim Shown As New List(Of String)
+        Main.Jkem.CommPort = ControllerPort & "-missing"
+        WhenShown("Comm Port Error", Sub(Box) ClickButton(Box, "OK"))
+        WhenShown("Communications Failure",
+            Sub(Box)
+                Shown.Add(Box.Text)
+                ClickButton(Box, "OK")
+            End Sub)
+
+        Assert.False(Main.Jkem.ConnectToInfinity())
+        Assert.Equal({"Communications Failure"}, Shown)
+    End Sub
+
     <Theory>
     <InlineData("No", False)>
     <InlineData("Yes", True)>
