@@ -35,6 +35,23 @@ Public Class ProgrammingTests
     End Sub
 
     <Fact>
+    Public Sub SaveFileThenOpenFileBringsTheProgramBackUnchanged()
+        Dim File As String = NewTempPath()
+        Dim Program As String = String.Join(vbLf, "HOME()", "LOOP_START(2)", "FILL()", "LOOP_END()", "END")
+        Main.TabControl1.SelectedIndex = 1
+        Main.rtbCommandBuilder.Text = Program
+        AnswerFileDialog("Save As", File, "Save")
+        Main.mnuProgSaveFile.PerformClick()
+        Main.rtbCommandBuilder.Text = ""
+        AnswerFileDialog("Locate Syringe Pump File", File, "Open")
+
+        Main.mnuProgOpenFile.PerformClick()
+
+        Assert.Equal(Program, Main.rtbCommandBuilder.Text)
+        IO.File.Delete(File)
+    End Sub
+
+    <Fact>
     Public Sub UploadWritesEachLineToTheController()
         Main.TabControl1.SelectedIndex = 1
         Main.Jkem.CommPort = ControllerPort

@@ -44,6 +44,32 @@ Public Class RunTimeTests
     End Sub
 
     <Fact>
+    Public Sub LoadProgramTakesACrLfFileThroughTheCheckAndEnablesStart()
+        Dim File As String = NewTempPath()
+        IO.File.WriteAllText(File, "HOME()" & vbCrLf & "DELAY_SEC(2)" & vbCrLf & "END" & vbCrLf)
+        AnswerFileDialog("Locate Syringe Pump File", File, "Open")
+
+        Main.mnuLoadProg.PerformClick()
+
+        Assert.Equal("HOME()" & vbLf & "DELAY_SEC(2)" & vbLf & "END" & vbLf, Main.rtbCommands.Text)
+        Assert.False(Main.btnContinue.Visible)
+        Assert.True(Main.btnStart.Enabled)
+        IO.File.Delete(File)
+    End Sub
+
+    <Fact>
+    Public Sub SaveProgramWritesTheProgramWithCrLf()
+        Dim File As String = NewTempPath()
+        Main.rtbCommands.Text = "HOME()" & vbLf & "END"
+        AnswerFileDialog("Save As", File, "Save")
+
+        Main.mnuFile_Save.PerformClick()
+
+        Assert.Equal("HOME()" & vbCrLf & "END", IO.File.ReadAllText(File))
+        IO.File.Delete(File)
+    End Sub
+
+    <Fact>
     Public Sub CheckHighlightsABadLineAndGoesOnAfterContinue()
         Dim Highlighted As String = Nothing
         Main.rtbCommands.Text = String.Join(vbLf, "HOME()", "FOO()", "END")

@@ -102,6 +102,21 @@ Public Module TestSupport
             End Sub)
     End Sub
 
+    ''' <summary>Answers a file dialog titled title with the file name path and its button.</summary>
+    Public Sub AnswerFileDialog(ByVal title As String, ByVal path As String, ByVal button As String)
+        WhenShown(title,
+            Sub(Dialog)
+                ' Mono's file dialog holds the file type box, then the file name box.
+                Dialog.Controls.OfType(Of ComboBox)().Where(Function(Box) Box.GetType() Is GetType(ComboBox))(1).Text = path
+                ClickButton(Dialog, button)
+            End Sub)
+    End Sub
+
+    ''' <summary>A path in the temporary folder where no file is yet.</summary>
+    Public Function NewTempPath() As String
+        Return IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString() & ".txt")
+    End Function
+
     ''' <summary>Raises a left-button event (OnMouseUp, OnMouseDown) at height y on a control.</summary>
     Public Sub RaiseMouse(ByVal handler As String, ByVal target As Control, ByVal y As Integer)
         Dim Raise As Reflection.MethodInfo = GetType(Control).GetMethod(handler,
