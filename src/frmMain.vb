@@ -1322,6 +1322,9 @@ Public Class frmMain
     ' add input parameters
     '************************************************************************
     Private Sub rtbBaseCommands_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles rtbBaseCommands.MouseUp
+        ' Mono's RichTextBox keeps the mouse capture from MouseDown until this handler returns, so
+        ' while it waits for a list selection the next click would come back here; let it go.
+        CType(sender, Control).Capture = False
         ' Each base command line is taken as a 20-pixel band. Row = e.Y \ 20, and only offsets
         ' 5..15 inside a band count, the same band MouseMove highlights. y = 47 gives row 2
         ' (WITHDRAW), offset 7, accepted. y = 58 gives offset 18 and is ignored. The Case numbers
@@ -1903,6 +1906,9 @@ Public Class frmMain
     ''' sent at once through Jkem.Send and is not syntax-checked.
     ''' </summary>
     Private Sub rtbImmedCommands_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles rtbImmedCommands.MouseUp
+        ' Mono's RichTextBox keeps the mouse capture from MouseDown until this handler returns, so
+        ' while it waits for a list selection the next click would come back here; let it go.
+        CType(sender, Control).Capture = False
         Dim TempX As Integer     'pointer to corresponding row number
         Dim TempY As Integer     'pointer to corresponding line number
         Dim prompt As String     'command loop00 prompt

@@ -52,6 +52,24 @@ Public Class ProgrammingTests
     End Sub
 
     <Fact>
+    Public Sub CommandListLetsTheMouseGoWhileItWaitsForTheAddress()
+        Dim Held As Boolean = True
+        Main.TabControl1.SelectedIndex = 1
+        Main.rdoDualPump.Checked = True
+        Main.rtbBaseCommands.Capture = True
+        WhenReady(Function() Main.lbxAddress.Visible,
+            Sub()
+                Held = Main.rtbBaseCommands.Capture
+                Main.lbxAddress.SelectedIndex = 1
+            End Sub)
+
+        RaiseMouse("OnMouseUp", Main.rtbBaseCommands, 10)
+
+        Assert.False(Held)
+        Assert.Equal("HOME(1)" & vbLf & "END", Main.rtbCommandBuilder.Text)
+    End Sub
+
+    <Fact>
     Public Sub UploadWritesEachLineToTheController()
         Main.TabControl1.SelectedIndex = 1
         Main.Jkem.CommPort = ControllerPort
