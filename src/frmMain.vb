@@ -11,7 +11,9 @@ Public Class frmMain
     'Mainline
     '************************************************************************
     <STAThread()> Shared Sub Main()
-        ' Runs the default instance of frmMain.
+        ' Runs the default instance of frmMain. An exception left unhandled in an event is shown in a
+        ' ThreadExceptionDialog, as Windows does by default; Abort ends the program.
+        AddHandler Application.ThreadException, Sub(s, e) If New ThreadExceptionDialog(e.Exception).ShowDialog() = DialogResult.Abort Then Application.Exit() : Environment.Exit(0)
         Application.Run(frmMain)
     End Sub
 
