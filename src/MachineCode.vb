@@ -46,10 +46,12 @@ Public Class Workstation
 
         MyPort.ReadTimeout = 3000
 
-        ' Try the handshake up to four times. A ReadLine timeout, or a write to a port that did not
-        ' open, is swallowed, so the loop simply tries again.
+        ' Try the handshake up to four times. Stale input (e.g. the replies to an upload) is dropped
+        ' first. A ReadLine timeout, or a write to a port that did not open, is swallowed, so the
+        ' loop simply tries again.
         For i As Integer = 1 To 4
             Try
+                MyPort.DiscardInBuffer()
                 MyPort.Write("READY()" & vbCr)
                 If MyPort.ReadLine.Contains("READY()OK") Then
                     ConnectionFlag = True : Exit For

@@ -22,7 +22,7 @@ Public Class MainWindowTests
             Assert.Equal(port, Main.Jkem.CommPort)
             Assert.Equal(baud, Main.Jkem.BaudRate)
         Finally
-            CloseMainForm(Main)
+            Main.Close()
         End Try
     End Sub
 
@@ -48,7 +48,7 @@ Public Class MainWindowTests
             Assert.Equal("COM3", Main.Jkem.CommPort)
             Assert.Equal(2400, Main.Jkem.BaudRate)
         Finally
-            CloseMainForm(Main)
+            Main.Close()
         End Try
     End Sub
 
@@ -66,7 +66,7 @@ Public Class MainWindowTests
             Assert.Equal("Version " & GetType(frmMain).Assembly.GetName().Version.ToString(), Version)
             Assert.DoesNotContain(Application.OpenForms.Cast(Of Form)(), Function(Shown) TypeOf Shown Is frmAbout)
         Finally
-            CloseMainForm(Main)
+            Main.Close()
         End Try
     End Sub
 

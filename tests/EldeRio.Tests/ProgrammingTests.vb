@@ -70,7 +70,7 @@ Public Class ProgrammingTests
     End Sub
 
     <Fact>
-    Public Sub UploadWritesEachLineToTheController()
+    Public Sub UploadWritesEachLineToTheControllerAndTheNextHandshakeSkipsTheReplies()
         Main.TabControl1.SelectedIndex = 1
         Main.Jkem.CommPort = ControllerPort
         Main.rtbCommandBuilder.Text = String.Join(vbLf, "HOME()", "LOOP_START(2)", "FILL()", "LOOP_END()", "END")
@@ -80,6 +80,9 @@ Public Class ProgrammingTests
 
         Dim Sent() As String = {"READY()", "HOME()", "LOOP_START(2)", "FILL()", "LOOP_END()", "END"}
         Assert.Equal(Sent, ControllerReceived(Sent.Length))
+        Dim Failure As Timer = WhenShown("Communications Failure", Sub(Box) ClickButton(Box, "OK"))
+        Assert.True(Main.Jkem.ConnectToInfinity())
+        Failure.Stop()
     End Sub
 
     <Fact>

@@ -18,18 +18,6 @@ Public Module TestSupport
         Return Main
     End Function
 
-    ''' <summary>
-    ''' Closes the main window as File > Exit does, first dropping the stand-in's replies that the
-    ''' test left unread (the upload reads none), which the pseudo-terminal would keep for the next.
-    ''' </summary>
-    Public Sub CloseMainForm(ByVal main As frmMain)
-        If main.Jkem.MyPort.IsOpen Then
-            GeneralCode.DelayMS(200)
-            main.Jkem.MyPort.DiscardInBuffer()
-        End If
-        main.Close()
-    End Sub
-
     ''' <summary>Empties the stand-in's log.</summary>
     Public Sub ClearControllerLog()
         IO.File.WriteAllText(Environment.GetEnvironmentVariable("CONTROLLER_LOG"), "")
@@ -47,8 +35,11 @@ Public Module TestSupport
         Return Lines
     End Function
 
-    ''' <summary>Runs act once ready() holds, checked every 50 ms while a wait pumps messages.</summary>
-    Public Sub WhenReady(ByVal ready As Func(Of Boolean), ByVal act As Action)
+    ''' <summary>
+    ''' Runs act once ready() holds, checked every 50 ms while a wait pumps messages. Returns the
+    ''' timer, for a test to stop when what it waits for may not come.
+    ''' </summary>
+    Public Function WhenReady(ByVal ready As Func(Of Boolean), ByVal act As Action) As Timer
         Dim Ticker As New Timer With {.Interval = 50}
 
         AddHandler Ticker.Tick,
@@ -59,15 +50,16 @@ Public Module TestSupport
                 End If
             End Sub
         Ticker.Start()
-    End Sub
+        Return Ticker
+    End Function
 
     Private ReadOnly Answered As New Object
 
     ''' <summary>Runs answer once on the first open form titled title, as soon as it shows.</summary>
-    Public Sub WhenShown(ByVal title As String, ByVal answer As Action(Of Form))
+    Public Function WhenShown(ByVal title As String, ByVal answer As Action(Of Form)) As Timer
         Dim Found As Form = Nothing
 
-        WhenReady(Function()
+        Return WhenReady(Function()
                       Found = Application.OpenForms.Cast(Of Form)().FirstOrDefault(
                           Function(Shown) Shown.Text = title AndAlso Shown.Tag IsNot Answered)
                       Return Found IsNot Nothing
@@ -76,7 +68,7 @@ Public Module TestSupport
                       Found.Tag = Answered
                       answer(Found)
                   End Sub)
-    End Sub
+    End Function
 
     ''' <summary>Clicks the button with this text anywhere on owner.</summary>
     Public Sub ClickButton(ByVal owner As Control, ByVal text As String)
@@ -133,7 +125,7 @@ Public MustInherit Class MainWindowTest
     Protected ReadOnly Main As frmMain = OpenMainForm()
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        CloseMainForm(Main)
+        Main.Close()
     End Sub
 
 End Class
