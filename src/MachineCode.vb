@@ -162,12 +162,12 @@ Public Class Workstation
     End Function
 
     ''' <summary>
-    ''' Drop pending output and stale input so an old reply is not taken as the handshake answer.
+    ''' Drop pending output and reconnect; ConnectToInfinity drops stale input, so an old reply is
+    ''' not taken as the handshake answer.
     ''' This allows up to four connect attempts, and each failed one shows its own message.
     ''' </summary>
     Public Sub ResetCommunictions()
         MyPort.DiscardOutBuffer()
-        If MyPort.BytesToRead > 0 Then MyPort.ReadExisting()
 
 
         If Not ConnectToInfinity() Then
