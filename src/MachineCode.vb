@@ -42,13 +42,13 @@ Public Class Workstation
             Return True
         End If
 
-        Call OpenPort()
+        ' A port that did not open has shown its own message; there is no handshake to try.
+        If Not OpenPort() Then Return False
 
         MyPort.ReadTimeout = 3000
 
         ' Try the handshake up to four times. Stale input (e.g. the replies to an upload) is dropped
-        ' first. A ReadLine timeout, or a write to a port that did not open, is swallowed, so the
-        ' loop simply tries again.
+        ' first. A ReadLine timeout, or a failed write, is swallowed, so the loop simply tries again.
         For i As Integer = 1 To 4
             Try
                 MyPort.DiscardInBuffer()
@@ -149,8 +149,10 @@ Public Class Workstation
                 ' ReadLine in the handshake depends on replies ending in a carriage return.
                 MyPort.NewLine = vbCr
             End If
+            Return True
         Catch ex As Exception
             MessageBox.Show("Error opening port " & CommPort & ".", "Comm Port Error", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
+            Return False
         End Try
     End Function
 

@@ -1187,8 +1187,8 @@ Public Class frmMain
         'Switch to the second tab (programming tab)
         TabControl1.SelectedIndex = 1
 
-        'Establish infinity controller communication
-        Jkem.ConnectToInfinity()
+        'Establish infinity controller communication; without it nothing is written
+        If Not Jkem.ConnectToInfinity() Then Exit Sub
 
         'Break commands into array and send to infinity controller
         CommandsArray = rtbCommandBuilder.Text.Split(LineDelay)

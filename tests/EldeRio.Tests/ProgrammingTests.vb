@@ -86,6 +86,26 @@ Public Class ProgrammingTests
     End Sub
 
     <Fact>
+    Public Sub UploadToAPortThatDoesNotOpenShowsItsMessageAndWritesNothing()
+        Dim Shown As New List(Of String)
+        Main.TabControl1.SelectedIndex = 1
+        Main.Jkem.CommPort = ControllerPort & "-missing"
+        Main.rtbCommandBuilder.Text = "HOME()" & vbLf & "END"
+        Dim Answers() As Timer = {"Comm Port Error", "Communications Failure"}.Select(
+            Function(Title) WhenShown(Title,
+                Sub(Box)
+                    Shown.Add(Box.Text)
+                    ClickButton(Box, "OK")
+                End Sub)).ToArray()
+
+        Main.mnuUpload.PerformClick()
+
+        Array.ForEach(Answers, Sub(Answer) Answer.Stop())
+        Assert.Equal({"Comm Port Error"}, Shown)
+        Assert.False(Main.Jkem.MyPort.IsOpen)
+    End Sub
+
+    <Fact>
     Public Sub ImmediateCommandIsBuiltSentAndAddedToTheHistory()
         Main.TabControl1.SelectedIndex = 2
         Main.Jkem.CommPort = ControllerPort

@@ -133,8 +133,8 @@ Public Class RunTimeTests
     <Fact>
     Public Sub FailedHandshakeShowsItsMessage()
         Dim Shown As New List(Of String)
-        Main.Jkem.CommPort = ControllerPort & "-missing"
-        WhenShown("Comm Port Error", Sub(Box) ClickButton(Box, "OK"))
+        ' A new pseudo-terminal's master opens as a port that nothing answers.
+        Main.Jkem.CommPort = "/dev/ptmx"
         WhenShown("Communications Failure",
             Sub(Box)
                 Shown.Add(Box.Text)
