@@ -183,7 +183,7 @@ Public Class Workstation
                 Exit Sub
         Next
 
-        MessageBox.Show("ChemCommander can not regain communication to the Infinity controller." & vbCrLf & "The application must be closed and restarted.", "Communications Link Lost", MessageBoxButtons.AbortRetryIgnore, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
+        MessageBox.Show("ChemCommander can not regain communication to the Infinity controller." & vbCrLf & "The application must be closed and restarted.", "Communications Link Lost", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
         Call ClosePort()
     End Sub
 
