@@ -43,7 +43,6 @@ Public Class frmMain
         Dim MySR As StreamReader       'Data stream to read preference file
         Dim MyString As String
         Dim ParseString() As String
-        Dim ErrorString As Exception  'the error code (if any) returned after error is trapped
 
         'Trap error and load default settings if reading error occurs
         Try
@@ -62,7 +61,6 @@ Public Class frmMain
             MySR.Close()
         Catch AllExceptions As Exception
             ' The failure is not shown to the user. The defaults apply without notice.
-            ErrorString = AllExceptions
             Jkem.CommPort = "COM1"
             Jkem.BaudRate = 9600
         End Try
@@ -154,9 +152,7 @@ Public Class frmMain
         ' "END", or goes to Jkem.Send. Lines are compared exactly, so extra spaces turn a keyword
         ' line into a plain send.
         Dim MyCursorPos As Integer : Dim MyStartPos As Integer  'Character poistion marker in the program window
-        Dim MyEndPos As Integer : Dim MyStringLength As Integer 'markers used to highlight the program window
         Dim TransmitNumber As Integer : Dim m As Integer
-        Dim MyMessageState As MessageClass
 
         'Initialize cursor position mark
         MyCursorPos = 0
@@ -318,14 +314,11 @@ Public Class frmMain
         ' 11 - 1 = 2 chars, "12". CInt throws on text that is not a number, and nothing in this
         ' method catches it.
         Dim MyCurrentPosition As Integer   'Character pointer at the current position of the outer loop start command
-        Dim MyStartPosition As Integer     'beginning character postion of the program that is about to be looped
-        Dim MyEndPosition As Integer       'ending character position of the program that is about to be looped
-        Dim MyCursorPos As Integer         'iterampiner that indexes down the text at onr character at a time
         Dim TempStart As Integer           'recieves the current command startng character index.
         Dim TempEnd As Integer             'recieves the current command ending character index.
         ' For i = 1 To NumLoops makes no pass at all when the count is below 1.
         Dim NumLoops As Integer            'Counter defined by LOOP_START(x).   NumLoops is set to x.
-        Dim i As Integer : Dim j As Integer 'genral purposr iterator variable
+        Dim i As Integer 'genral purposr iterator variable
         Dim m As Integer : Dim n As Integer 'general purpose variables used to index through the program
 
         'Find the loop begin command and record the next character following the 
@@ -473,13 +466,10 @@ Public Class frmMain
         ' The count comes from the nested LOOP_START text in txbCurrentCommand. It is parsed the
         ' same way: the characters between "(" and the final character.
         Dim MyCurrentPosition As Integer   'Character pointer at the current position of the outer loop start command
-        Dim MyStartPosition As Integer     'beginning character postion of the program that is about to be looped
-        Dim MyEndPosition As Integer       'ending character position of the program that is about to be looped
-        Dim MyCursorPos As Integer         'iterampiner that indexes down the text at onr character at a time
         Dim TempStart As Integer           'recieves the current command startng character index.
         Dim TempEnd As Integer             'recieves the current command ending character index.
         Dim NumLoops As Integer            'Counter defined by LOOP_START(x).   NumLoops is set to x.
-        Dim i As Integer : Dim j As Integer 'genral purposr iterator variable
+        Dim i As Integer 'genral purposr iterator variable
         Dim m As Integer : Dim n As Integer 'general purpose variables used to index through the program
 
         'Find the loop begin command and record the next character following the 
@@ -625,9 +615,6 @@ Public Class frmMain
         ' line passes. gbxProgOptions stays hidden until then, so Load and Start cannot be used.
         Dim TempEnd As Integer           'reads in the end of the current command string
         Dim TempStart As Integer      'reads in the start of the current command string
-        Dim MyCommands As String
-        Dim CommandsArray() As String
-        Dim RowCount As Integer
         Dim myMessageState As New MessageClass
         Dim SysString As String = ""
 
@@ -1247,7 +1234,6 @@ Public Class frmMain
         ' removed, leaving "HOME()\nEND".
         Dim TempEnd As Integer      'End pointer of a commmand line
         Dim TempStart As Integer    'start pointer of a command line
-        Dim TempNewline As Integer  'pointer to the newline value for the previous command
 
         TempEnd = rtbCommandBuilder.Text.LastIndexOf(vbLf)
         TempStart = TempEnd
@@ -1333,7 +1319,6 @@ Public Class frmMain
         ' follow the line order in InitProgrammingTab.
         Dim TempX As Integer     'pointer to corresponding row number
         Dim TempY As Integer     'pointer to corresponding line number
-        Dim prompt As String     'command loop00 prompt
 
         'Find row and line numbers of selected text when the mouse is released
         TempY = e.Y \ 20
@@ -1913,7 +1898,6 @@ Public Class frmMain
         CType(sender, Control).Capture = False
         Dim TempX As Integer     'pointer to corresponding row number
         Dim TempY As Integer     'pointer to corresponding line number
-        Dim prompt As String     'command loop00 prompt
 
         'Find row and line numbers of selected text when the mouse is released
         TempY = e.Y \ 20
@@ -2304,7 +2288,6 @@ Public Class frmMain
     ''' Rebuilds only the Immediate list: addresses 0 (all) through 15.
     ''' </summary>
     Private Sub rdoImmedMulti_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rdoImmedMulti.CheckedChanged
-        Dim m As Integer
 
         If rdoImmedMulti.Checked Then
             lsbImmedAddress.BeginUpdate()
