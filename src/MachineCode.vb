@@ -60,7 +60,7 @@ Public Class Workstation
             End Try
             System.Windows.Forms.Application.DoEvents()
         Next
-        MyPort.ReadTimeout = -1
+        MyPort.ReadTimeout = IO.Ports.SerialPort.InfiniteTimeout
 
         If Not ConnectionFlag Then _
             MessageBox.Show("Communications not established with Infinity Controller.", "Communications Failure", _
@@ -156,12 +156,12 @@ Public Class Workstation
         End Try
     End Function
 
-    Public Function ClosePort() As Boolean
+    Public Sub ClosePort()
         Try
             MyPort.Close()
         Catch
         End Try
-    End Function
+    End Sub
 
     ''' <summary>
     ''' Drop pending output and reconnect; ConnectToInfinity drops stale input, so an old reply is
